@@ -42,7 +42,7 @@ Public Class Form1
         If Me.Width <= 320 Then
             picSplash.SizeMode = PictureBoxSizeMode.StretchImage
         End If
-        Dim strImage As String = GetAppPath() & "\" & "StartupSplash.jpg"
+        Dim strImage As String = System.IO.Path.Combine(GetAppPath(), "StartupSplash.jpg")
 
         If System.IO.File.Exists(strImage) Then
             picSplash.Image = New Bitmap(strImage)
@@ -56,7 +56,7 @@ Public Class Form1
         If e.X > (Me.Width / 4) AndAlso e.Y < (Me.Height / 4) Then
             Me.Close()
         Else
-            Dim strEXE As String = GetAppPath() & "\" & "k-mobile.exe"
+            Dim strEXE As String = System.IO.Path.Combine(GetAppPath(), "k-mobile.exe")
             If System.IO.File.Exists(strEXE) Then
                 StartNewApp(strEXE)
             End If
