@@ -1,5 +1,7 @@
 Public Class Form1
 
+    Private blnLaunching As Boolean
+
     Private Function GetAppPath() As String
         Return System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetModules()(0).FullyQualifiedName)
     End Function
@@ -51,11 +53,15 @@ Public Class Form1
     End Sub
 
     Private Sub picSplash_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picSplash.MouseDown
+        ' Taps during the wait after a launch tap are ignored: they neither launch again nor close the form
+        ' from inside the wait's message pump.
+        If blnLaunching Then Exit Sub
         ' Taps right of the first quarter of the width and inside the top quarter of the height
         ' close without launching. On a 240x320 screen, that means X above 60 and Y below 80.
         If e.X > (Me.Width / 4) AndAlso e.Y < (Me.Height / 4) Then
             Me.Close()
         Else
+            blnLaunching = True
             Dim strEXE As String = System.IO.Path.Combine(GetAppPath(), "k-mobile.exe")
             If System.IO.File.Exists(strEXE) Then
                 StartNewApp(strEXE)

@@ -74,9 +74,21 @@ Public Class Form1Tests
     <Test>
     Public Sub TapOutsideCloseAreaLaunchesKMobileShowsNoticeAndClosesAfterTenSeconds()
         Dim form As Form1 = ShowForm()
+        ' Taps during the wait, one outside and one inside the close area, neither wait again nor close early.
+        Dim closedEarly As Boolean
+        Dim secondTaps As New Timer() With {.Interval = 3000}
+        AddHandler secondTaps.Tick, Sub(sender, e)
+                                        secondTaps.Dispose()
+                                        Tap(form, 0, form.Height - 1)
+                                        Tap(form, form.Width - 1, 0)
+                                        closedEarly = form.IsDisposed
+                                    End Sub
+        secondTaps.Start()
         Dim watch As Stopwatch = Stopwatch.StartNew()
         Tap(form, form.Width \ 4, form.Height \ 4 - 1)
         Assert.GreaterOrEqual(watch.Elapsed.TotalSeconds, 10)
+        Assert.Less(watch.Elapsed.TotalSeconds, 12)
+        Assert.IsFalse(closedEarly)
         Assert.IsTrue(noticeShown)
         Assert.IsTrue(form.IsDisposed)
         Assert.IsTrue(File.Exists(AppFile("k-mobile.log")))
