@@ -13,7 +13,7 @@ Public Class Form1
 
         ' A failed start is ignored; the notice and close still follow.
         Try
-            Dim p As Process = Process.Start(st)
+            Process.Start(st)
         Catch
 
         End Try
